@@ -152,6 +152,7 @@ Partial Public Class MiniStatement
         Dim proxyAuthentication As New Proxy.AuthenticationClient()
 
         dsAccDetailsAndMenus = proxyAuthentication.GetHdAccountsAndMenus(Bank.SessionHelper.User.UserId, Session("ParentLoginId"))
+        Session("HelpDesk_AccountList") = dsAccDetailsAndMenus
 
         uxAccoutDetailsGrid.DataSource = dsAccDetailsAndMenus.Tables("Account")
         uxAccoutDetailsGrid.DataBind()

@@ -11,6 +11,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope>
 Public Class ministatement_aspx
     Inherits Global.MiniStatement
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared initialized As Boolean
     Private Shared stringResource As Object
