@@ -9,4 +9,15 @@ Public Class Global_asax
         Bank.SessionHelper.LoggedInClientId = ConfigurationManager.AppSettings("SignInClientId")
     End Sub
 
+    ''' <summary>
+    ''' Precompiled pages keep the &lt;pages&gt; settings that they were compiled with: this applies web.config's
+    ''' enableEventValidation to them, as ASP.NET does for the pages it compiles from their markup.
+    ''' </summary>
+    Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
+        Dim page As Page = TryCast(Context.Handler, Page)
+        If page IsNot Nothing Then
+            page.EnableEventValidation = CType(System.Web.Configuration.WebConfigurationManager.GetSection("system.web/pages"), System.Web.Configuration.PagesSection).EnableEventValidation
+        End If
+    End Sub
+
 End Class

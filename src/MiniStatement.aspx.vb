@@ -54,7 +54,7 @@ Partial Public Class MiniStatement
                     If radiobtn.Checked Then
                         ViewState("AccountId") = hdnAccID.Value
                         uxStatement_Click(Nothing, Nothing)
-                        Exit Sub
+                        Exit For
                     End If
                 Next
             End If

@@ -104,12 +104,12 @@ Namespace MelleLio.WsHelpDesk.Proxy
         ''' <summary>Tables: the mini statement, the balances, the account's details and its uncleared amount.</summary>
         Public Function GetAccountMiniStatement(ByVal accountId As Integer, ByVal orgElementId As Integer) As DataSet
             Dim balance, unpassedDb, unpassedCr As Decimal
-            Dim statementTable As DataTable = Statement(Nothing, 0, 0, 0)
+            Dim accounts As DataRow() = Rows("Account", "AccountId = '{0}' AND OrgElementId = '{1}'", accountId, orgElementId)
+            Dim statementTable As DataTable = Statement(If(accounts.Length > 0, accountId, Nothing), balance, unpassedDb, unpassedCr)
             Dim balances As DataTable = NewTable("Balance", "Balance", "UnPassedDb", "UnPassedCr", "WithdrawableAmount")
             Dim details As DataTable = Source.Tables("Account").Clone()
             Dim uncleared As DataTable = NewTable("Uncleared", "UnclearedOutAmt")
-            For Each account As DataRow In Rows("Account", "AccountId = '{0}' AND OrgElementId = '{1}'", accountId, orgElementId)
-                statementTable = Statement(accountId, balance, unpassedDb, unpassedCr)
+            For Each account As DataRow In accounts
                 Dim unclearedOut As Decimal = Amount(account("UnclearedOutAmt"))
                 balances.Rows.Add(balance, unpassedDb, unpassedCr, balance - unpassedDb - unclearedOut)
                 details.ImportRow(account)
