@@ -4,7 +4,7 @@ set -eu
 root=$(cd "$(dirname "$0")" && pwd)
 dotnet build -nologo -v q "$root/tests/Tests.vbproj"
 TEST_SITES=1 "$root/start.sh" & site=$!
-trap 'rc=$?; kill $site; wait $site; exit $rc' EXIT
+trap 'rc=$?; kill $site; wait $site || true; exit $rc' EXIT
 for port in 8080 8081 8082; do
   for i in $(seq 120); do curl -sf -o /dev/null "http://127.0.0.1:$port/MiniStatement.aspx" && break; sleep 1; done
 done
