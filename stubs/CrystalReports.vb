@@ -23,10 +23,8 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Public ReadOnly Property SummaryInfo As New SummaryInfo()
 
-        Public Property FileName As String
-
+        ''' <summary>This stand-in renders no report file, so it reads none.</summary>
         Public Sub Load(ByVal filename As String)
-            Me.FileName = filename
         End Sub
 
         Public Sub SetDataSource(ByVal dataSet As DataSet)
