@@ -3,7 +3,8 @@ Partial Public Class CrystalViewer
 
     ''' <summary>
     ''' Loads the report of Bank.SessionHelper.ReportAttributes; for exportOption=LocalDisk exports it in the asked format
-    ''' to a file in the temp folder and sends the browser back to the page it came from with ?filename=.
+    ''' to a file in the temp folder, kept as this session's export in Session("HelpDesk_ExportFile"), and sends the browser
+    ''' back to the page it came from with ?filename=.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
@@ -19,6 +20,7 @@ Partial Public Class CrystalViewer
         If Request("exportOption") = "LocalDisk" Then
             Dim fileName As String = Guid.NewGuid().ToString("N") & ".pdf"
             report.ExportToDisk(CType(Val(Request("format")), CrystalDecisions.Shared.ExportFormatType), Path.Combine(Path.GetTempPath(), fileName))
+            Session("HelpDesk_ExportFile") = fileName
             Response.Redirect(Request.UrlReferrer.AbsolutePath & "?filename=" & fileName)
         End If
 

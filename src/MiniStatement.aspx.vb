@@ -75,6 +75,7 @@ Partial Public Class MiniStatement
             End If
 
         Catch ex As Exception
+            UserControls.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -219,31 +220,31 @@ Partial Public Class MiniStatement
 
             If Not dsAcountType Is Nothing Then
                 If dsAcountType.Tables(0).Rows.Count > 0 Then
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("Address")) Then
+                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("Address").ToString()) Then
                         reportAttributes.ReportParameter.Add("@Address", dsAcountType.Tables(0).Rows(0)("Address").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("@Address", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("TelephoneNumber")) Then
+                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("TelephoneNumber").ToString()) Then
                         reportAttributes.ReportParameter.Add("@telno", dsAcountType.Tables(0).Rows(0)("TelephoneNumber").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("@telno", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("accountStatusCode")) Then
+                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("accountStatusCode").ToString()) Then
                         reportAttributes.ReportParameter.Add("AccountStatus", dsAcountType.Tables(0).Rows(0)("accountStatusCode").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("AccountStatus", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("CurrencyCode")) Then
+                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("CurrencyCode").ToString()) Then
                         reportAttributes.ReportParameter.Add("CurrCode", dsAcountType.Tables(0).Rows(0)("CurrencyCode").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("CurrCode", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("CurrencyDescription")) Then
+                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("CurrencyDescription").ToString()) Then
                         reportAttributes.ReportParameter.Add("CurrDesc", dsAcountType.Tables(0).Rows(0)("CurrencyDescription").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("CurrDesc", String.Empty)
@@ -413,13 +414,14 @@ Partial Public Class MiniStatement
 
             request.Timeout = 15000
             request.ContentLength = byteArray.Length
-            Dim dataStream As Stream = request.GetRequestStream()
-            dataStream.Write(byteArray, 0, byteArray.Length)
-            dataStream.Close()
+            Using dataStream As Stream = request.GetRequestStream()
+                dataStream.Write(byteArray, 0, byteArray.Length)
+            End Using
 
-            Dim response As WebResponse = request.GetResponse()
-            Dim reader As New StreamReader(response.GetResponseStream())
-            Dim responseStr As String = reader.ReadToEnd()
+            Dim responseStr As String
+            Using response As WebResponse = request.GetResponse(), reader As New StreamReader(response.GetResponseStream())
+                responseStr = reader.ReadToEnd()
+            End Using
             Dim statusCode As String = responseStr.Split(",")(0).Split(":")(1)
 
             If Val(statusCode) = 1 Then
@@ -447,7 +449,7 @@ Partial Public Class MiniStatement
 
     Private Function GetTempFilePath() As String
         Dim requestedName As String = Request("filename")
-        If requestedName Is Nothing Then
+        If requestedName Is Nothing OrElse requestedName <> Session("HelpDesk_ExportFile") Then
             Return Nothing
         End If
         Try

@@ -10,8 +10,8 @@ Public Class Browser
 
     Public Property Html As String
 
-    Public Sub New(Optional ByVal port As Integer = 8080)
-        Open(New Uri($"http://127.0.0.1:{port}/MiniStatement.aspx"), Nothing)
+    Public Sub New(Optional ByVal port As Integer = 8080, Optional ByVal query As String = "")
+        Open(New Uri($"http://127.0.0.1:{port}/MiniStatement.aspx{query}"), Nothing)
     End Sub
 
     Private Sub Open(ByVal target As Uri, ByVal form As HttpContent)

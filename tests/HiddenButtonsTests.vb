@@ -24,6 +24,24 @@ Public Class HiddenButtonsTests
     End Sub
 
     <Fact>
+    Public Sub SendToMailForAnAccountWithoutACurrencyDescription()
+        Dim browser As New Browser(8081)
+        MiniStatementTests.SelectAccount(browser, 3)
+        browser.Post(button:=SendToMail)
+        Assert.Equal("{""status"":1,""message"":""Mail sent to anita.rao@example.com""}", browser.MessageBoard)
+    End Sub
+
+    <Fact>
+    Public Sub AFileThisSessionDidNotExportIsNeitherMailedNorDeleted()
+        Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+        File.WriteAllText(fileName, "another session's statement")
+        Dim browser As New Browser(query:="?filename=" & Path.GetFileName(fileName))
+        Assert.True(File.Exists(fileName))
+        Assert.Null(browser.MessageBoard)
+        File.Delete(fileName)
+    End Sub
+
+    <Fact>
     Public Sub SendToMailForAClientWithoutAnEmailAddress()
         Dim browser As New Browser(8082)
         browser.Post(button:=SendToMail)
