@@ -1,4 +1,4 @@
-' The page's hidden buttons (jobs 6 to 8), pressed on the same build served with <pages enableEventValidation="false"/>:
+' The page's hidden buttons (Send To Mail, Print, Cancel), pressed on the same build served with <pages enableEventValidation="false"/>:
 ' port 8081 signed in as a client with an e-mail address, port 8082 as one without.
 Public Class HiddenButtonsTests
 

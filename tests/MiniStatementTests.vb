@@ -1,4 +1,4 @@
-' Jobs 1 to 5 of the page, on the site as it ships (port 8080), signed in as user 1 of stubs/HelpDeskData.xml.
+' The page as it ships (port 8080), signed in as user 1 of stubs/HelpDeskData.xml: its accounts, statements and their pages.
 Public Class MiniStatementTests
 
     Friend Const Grid As String = "ctl00$CPH_HelpDesk$uxAccoutDetailsGrid"

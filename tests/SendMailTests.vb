@@ -1,4 +1,4 @@
-' MiniStatement.SendMail (job 9), called as other code calls it, in an application domain whose configuration file holds
+' MiniStatement.SendMail, called as other code calls it, in an application domain whose configuration file holds
 ' the given appSettings, posting to the mail API stand-in that start.sh runs.
 Public Class SendMailTests
 
