@@ -15,7 +15,7 @@ Partial Public Class MiniStatement
     Inherits System.Web.UI.Page
 
     Private proxyClient As New MelleLio.WsHelpDesk.Proxy.ClientClient
-    Private proxyAppGlo As New MelleLio.WsHelpDesk.Proxy.AppGlobalClient
+    Private proxyAppGlobal As New MelleLio.WsHelpDesk.Proxy.AppGlobalClient
 
     Protected Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         Try
@@ -31,7 +31,7 @@ Partial Public Class MiniStatement
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        Dim errormgs As String = String.Empty
+        Dim errorMsg As String = String.Empty
         Try
 
             Response.Cache.SetCacheability(HttpCacheability.Server)
@@ -63,7 +63,7 @@ Partial Public Class MiniStatement
                 IsClientEmailAvailable(Val(ViewState("AccountId")), Val(Bank.SessionHelper.SelectedAccountOrgElementId))
 
                 If Not String.IsNullOrEmpty(uxClientEmailAddress.Value) Then
-                    SendMail(uxClientEmailAddress.Value, errormgs)
+                    SendMail(uxClientEmailAddress.Value, errorMsg)
 
                 End If
             End If
@@ -71,7 +71,7 @@ Partial Public Class MiniStatement
 
             If IsFileExist() Then
                 File.Delete(GetTempFilePath())
-                UserControls.MessageBox.Show("There is some problem while sending the mail,please try again." & errormgs)
+                UserControls.MessageBox.Show("There is some problem while sending the mail,please try again." & errorMsg)
             End If
 
         Catch ex As Exception
@@ -85,7 +85,7 @@ Partial Public Class MiniStatement
         Dim accessOptions As AdDataAccessOptions = New AdDataAccessOptions()
         Dim dictionary As Dictionary(Of String, Object) = New Dictionary(Of String, Object)()
         Dim errMsg As String = String.Empty
-        Dim dsBranchMagnetic As DataSet = New DataSet()
+        Dim dsMiniStatement As DataSet = New DataSet()
 
         Try
             UserControls.MessageBox.DisplayNone()
@@ -97,14 +97,14 @@ Partial Public Class MiniStatement
             Dim dtAccDetails As DataTable = dv.ToTable()
             ViewState("dtAccDetails") = dtAccDetails
             If uxAccoutDetailsGrid.Rows.Count > 0 Then
-                dsBranchMagnetic = proxyClient.GetAccountMiniStatement(ViewState("AccountId"), dtAccDetails.Rows(0)("OrgElementId").ToString())
+                dsMiniStatement = proxyClient.GetAccountMiniStatement(ViewState("AccountId"), dtAccDetails.Rows(0)("OrgElementId").ToString())
 
-                If (Not dsBranchMagnetic Is Nothing) AndAlso (dsBranchMagnetic.Tables.Count > 0 AndAlso dsBranchMagnetic.Tables(0).Rows.Count > 0) Then
-                    ViewState("Ledger") = dsBranchMagnetic
+                If (Not dsMiniStatement Is Nothing) AndAlso (dsMiniStatement.Tables.Count > 0 AndAlso dsMiniStatement.Tables(0).Rows.Count > 0) Then
+                    ViewState("Ledger") = dsMiniStatement
                     CType(uxPrint, ui_Print).Visible = True
                     uxStatementDiv.Visible = True
                     uxStatementGrid.Visible = True
-                    uxStatementGrid.DataSource = dsBranchMagnetic.Tables(0)
+                    uxStatementGrid.DataSource = dsMiniStatement.Tables(0)
                     uxStatementGrid.DataBind()
 
                 Else
@@ -165,14 +165,14 @@ Partial Public Class MiniStatement
 
     End Sub
 
-#Region "Export Statemnet and Send to mail Statemnet"
+#Region "Export Statement and Send to mail Statement"
 
     Private Sub AccountStatementReport(ByVal dtAccDetails As DataTable, ByVal dataSourceLedgerReport As DataSet, ByVal exportFormat As Integer, Optional ByVal exportOption As String = "")
 
         Dim errorMessage As String = Nothing
         Dim accessOptions As AdDataAccessOptions = New AdDataAccessOptions()
         Dim dictionary As Dictionary(Of String, Object) = New Dictionary(Of String, Object)()
-        Dim dsAcountType As New DataSet
+        Dim dsClientAddress As New DataSet
         Dim dsLedgerBalance As New DataSet
         Dim path As String
         Dim branchId As Integer
@@ -182,14 +182,14 @@ Partial Public Class MiniStatement
             Dim i As Integer = 0
             For i = 0 To uxAccoutDetailsGrid.Rows.Count - 1 Step 1
 
-                Dim AccountType As RadioButton = CType(uxAccoutDetailsGrid.Rows(i).Cells(0).FindControl("uxselectrdo"), RadioButton)
+                Dim radiobtn As RadioButton = CType(uxAccoutDetailsGrid.Rows(i).Cells(0).FindControl("uxselectrdo"), RadioButton)
 
-                If AccountType.Checked = True Then
+                If radiobtn.Checked = True Then
                     branchId = Convert.ToInt64(Convert.ToInt32(uxAccoutDetailsGrid.DataKeys(i)("OrgElementId")))
                 End If
             Next
 
-            dsAcountType = proxyClient.GetClientAddress(branchId, ViewState("AccountId"))
+            dsClientAddress = proxyClient.GetClientAddress(branchId, ViewState("AccountId"))
             Dim branchName As String = String.Format("({0}) {1}", dtAccDetails.Rows(0)("BranchCode"), dtAccDetails.Rows(0)("BranchName"))
 
             reportAttributes.ReportParameter.Clear()
@@ -218,34 +218,34 @@ Partial Public Class MiniStatement
             reportAttributes.ReportParameter.Add("AvailableBalance", dataSourceLedgerReport.Tables(1).Rows(0)("WithdrawableAmount"))
             reportAttributes.ReportParameter.Add("UnclearedAmount", dataSourceLedgerReport.Tables(3).Rows(0)("UnclearedOutAmt"))
 
-            If Not dsAcountType Is Nothing Then
-                If dsAcountType.Tables(0).Rows.Count > 0 Then
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("Address").ToString()) Then
-                        reportAttributes.ReportParameter.Add("@Address", dsAcountType.Tables(0).Rows(0)("Address").ToString())
+            If Not dsClientAddress Is Nothing Then
+                If dsClientAddress.Tables(0).Rows.Count > 0 Then
+                    If Not String.IsNullOrEmpty(dsClientAddress.Tables(0).Rows(0)("Address").ToString()) Then
+                        reportAttributes.ReportParameter.Add("@Address", dsClientAddress.Tables(0).Rows(0)("Address").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("@Address", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("TelephoneNumber").ToString()) Then
-                        reportAttributes.ReportParameter.Add("@telno", dsAcountType.Tables(0).Rows(0)("TelephoneNumber").ToString())
+                    If Not String.IsNullOrEmpty(dsClientAddress.Tables(0).Rows(0)("TelephoneNumber").ToString()) Then
+                        reportAttributes.ReportParameter.Add("@telno", dsClientAddress.Tables(0).Rows(0)("TelephoneNumber").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("@telno", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("accountStatusCode").ToString()) Then
-                        reportAttributes.ReportParameter.Add("AccountStatus", dsAcountType.Tables(0).Rows(0)("accountStatusCode").ToString())
+                    If Not String.IsNullOrEmpty(dsClientAddress.Tables(0).Rows(0)("accountStatusCode").ToString()) Then
+                        reportAttributes.ReportParameter.Add("AccountStatus", dsClientAddress.Tables(0).Rows(0)("accountStatusCode").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("AccountStatus", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("CurrencyCode").ToString()) Then
-                        reportAttributes.ReportParameter.Add("CurrCode", dsAcountType.Tables(0).Rows(0)("CurrencyCode").ToString())
+                    If Not String.IsNullOrEmpty(dsClientAddress.Tables(0).Rows(0)("CurrencyCode").ToString()) Then
+                        reportAttributes.ReportParameter.Add("CurrCode", dsClientAddress.Tables(0).Rows(0)("CurrencyCode").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("CurrCode", String.Empty)
                     End If
 
-                    If Not String.IsNullOrEmpty(dsAcountType.Tables(0).Rows(0)("CurrencyDescription").ToString()) Then
-                        reportAttributes.ReportParameter.Add("CurrDesc", dsAcountType.Tables(0).Rows(0)("CurrencyDescription").ToString())
+                    If Not String.IsNullOrEmpty(dsClientAddress.Tables(0).Rows(0)("CurrencyDescription").ToString()) Then
+                        reportAttributes.ReportParameter.Add("CurrDesc", dsClientAddress.Tables(0).Rows(0)("CurrencyDescription").ToString())
                     Else
                         reportAttributes.ReportParameter.Add("CurrDesc", String.Empty)
                     End If
@@ -338,7 +338,7 @@ Partial Public Class MiniStatement
     Private Sub SendMail(ByVal toEmailAddress As String, ByRef errorMsg As String)
         Dim sbBody As StringBuilder = New StringBuilder()
         Dim dsEmailConfig As DataSet = New DataSet()
-        Dim filenameToenq As String = GetTempFilePath()
+        Dim tempFilePath As String = GetTempFilePath()
         Try
 
             Dim proxyAuthentication As New Proxy.AuthenticationClient()
@@ -352,16 +352,16 @@ Partial Public Class MiniStatement
             Dim body_str As New System.Text.StringBuilder()
             body_str.Append("<br>This is Mail for Account Statement<br>")
 
-            Dim filename_str As String = Path.GetFileName(filenameToenq)
-            Dim content_str As String = Convert.ToBase64String(File.ReadAllBytes(filenameToenq))
+            Dim filename_str As String = Path.GetFileName(tempFilePath)
+            Dim content_str As String = Convert.ToBase64String(File.ReadAllBytes(tempFilePath))
 
             Dim proxyFundTransfer As New Proxy.FundTransferClient()
-            Dim responceOfMail As String
-            responceOfMail = proxyFundTransfer.SendMail(body_str.ToString(), toEmailAddress, subject.ToString(), File.ReadAllBytes(filenameToenq), filename_str.ToString())
-            UserControls.MessageBox.Show(responceOfMail)
+            Dim responseOfMail As String
+            responseOfMail = proxyFundTransfer.SendMail(body_str.ToString(), toEmailAddress, subject.ToString(), File.ReadAllBytes(tempFilePath), filename_str.ToString())
+            UserControls.MessageBox.Show(responseOfMail)
 
             If IsFileExist() Then
-                File.Delete(filenameToenq)
+                File.Delete(tempFilePath)
             End If
             proxyFundTransfer.Close()
 
