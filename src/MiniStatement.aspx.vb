@@ -21,7 +21,7 @@ Partial Public Class MiniStatement
         Try
 
             UserControls.MessageBox.DisplayNone()
-            CType(uxPrint, ui_Print).GridToPrintClientID = uxStatementGrid.ClientID
+            uxPrint.GridToPrintClientID = uxStatementGrid.ClientID
 
         Catch ex As Exception
             UserControls.MessageBox.Show(ex.Message)
@@ -38,16 +38,11 @@ Partial Public Class MiniStatement
             Response.Cache.SetAllowResponseInBrowserHistory(False)
 
             If Not IsPostBack Then
-                Dim dsAccoutTypes As DataSet
-
-                dsAccoutTypes = New DataSet()
-
                 BindAccountGrid()
             End If
 
             If uxAccoutDetailsGrid.Rows.Count > 0 Then
-                Dim i As Integer = 0
-                For i = 0 To uxAccoutDetailsGrid.Rows.Count - 1 Step 1
+                For i As Integer = 0 To uxAccoutDetailsGrid.Rows.Count - 1
 
                     Dim radiobtn As RadioButton = TryCast(uxAccoutDetailsGrid.Rows(i).Cells(0).FindControl("uxselectrdo"), RadioButton)
                     Dim hdnAccID As HiddenField = TryCast(uxAccoutDetailsGrid.Rows(i).Cells(0).FindControl("hidgridaccountId"), HiddenField)
@@ -82,9 +77,6 @@ Partial Public Class MiniStatement
 
     Protected Sub uxStatement_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles uxStatement.Click
 
-        Dim accessOptions As AdDataAccessOptions = New AdDataAccessOptions()
-        Dim dictionary As Dictionary(Of String, Object) = New Dictionary(Of String, Object)()
-        Dim errMsg As String = String.Empty
         Dim dsMiniStatement As DataSet = New DataSet()
 
         Try
@@ -101,7 +93,7 @@ Partial Public Class MiniStatement
 
                 If (Not dsMiniStatement Is Nothing) AndAlso (dsMiniStatement.Tables.Count > 0 AndAlso dsMiniStatement.Tables(0).Rows.Count > 0) Then
                     ViewState("Ledger") = dsMiniStatement
-                    CType(uxPrint, ui_Print).Visible = True
+                    uxPrint.Visible = True
                     uxStatementDiv.Visible = True
                     uxStatementGrid.Visible = True
                     uxStatementGrid.DataSource = dsMiniStatement.Tables(0)
@@ -159,7 +151,6 @@ Partial Public Class MiniStatement
         uxAccoutDetailsGrid.DataBind()
 
         Dim uxSelectRadio As RadioButton = CType(uxAccoutDetailsGrid.Rows(0).Cells(0).FindControl("uxselectrdo"), RadioButton)
-        Dim uxOrgElementIdHidden As HiddenField = CType(uxAccoutDetailsGrid.Rows(0).Cells(0).FindControl("uxOrgElementIdHidden"), HiddenField)
 
         uxSelectRadio.Checked = True
 
@@ -170,8 +161,6 @@ Partial Public Class MiniStatement
     Private Sub AccountStatementReport(ByVal dtAccDetails As DataTable, ByVal dataSourceLedgerReport As DataSet, ByVal exportFormat As Integer, Optional ByVal exportOption As String = "")
 
         Dim errorMessage As String = Nothing
-        Dim accessOptions As AdDataAccessOptions = New AdDataAccessOptions()
-        Dim dictionary As Dictionary(Of String, Object) = New Dictionary(Of String, Object)()
         Dim dsClientAddress As New DataSet
         Dim dsLedgerBalance As New DataSet
         Dim path As String
@@ -179,13 +168,12 @@ Partial Public Class MiniStatement
         Dim reportAttributes As ReportAttributes = Bank.SessionHelper.ReportAttributes
         Try
 
-            Dim i As Integer = 0
-            For i = 0 To uxAccoutDetailsGrid.Rows.Count - 1 Step 1
+            For i As Integer = 0 To uxAccoutDetailsGrid.Rows.Count - 1
 
                 Dim radiobtn As RadioButton = CType(uxAccoutDetailsGrid.Rows(i).Cells(0).FindControl("uxselectrdo"), RadioButton)
 
                 If radiobtn.Checked = True Then
-                    branchId = Convert.ToInt64(Convert.ToInt32(uxAccoutDetailsGrid.DataKeys(i)("OrgElementId")))
+                    branchId = Convert.ToInt32(uxAccoutDetailsGrid.DataKeys(i)("OrgElementId"))
                 End If
             Next
 
@@ -297,10 +285,7 @@ Partial Public Class MiniStatement
 
         Catch ex As Exception
             UserControls.MessageBox.Show(ex.Message)
-        Finally
-            Dim i As Integer = 0
         End Try
-        reportAttributes = Nothing
     End Sub
 
     Private Function ShowValueDateColumn() As Boolean
@@ -308,7 +293,6 @@ Partial Public Class MiniStatement
         Dim ShowValueDate As Boolean = False
         Dim dsParameter As DataSet = New DataSet()
         Dim accessOptions As AdDataAccessOptions = New AdDataAccessOptions()
-        Dim sqlSb As StringBuilder = New StringBuilder()
         Try
             accessOptions.Query = String.Format("SELECT isnull(Value,0) FROM dbo.g_BankVariables WHERE NAME = 'IS_APPLY_VALUEDATE_LOGIC'")
             accessOptions.ConnectionInfo = New AdConnectionInfo(ViewState("Connection").ToString())
@@ -336,7 +320,6 @@ Partial Public Class MiniStatement
 #Region " Send Mail "
 
     Private Sub SendMail(ByVal toEmailAddress As String, ByRef errorMsg As String)
-        Dim sbBody As StringBuilder = New StringBuilder()
         Dim dsEmailConfig As DataSet = New DataSet()
         Dim tempFilePath As String = GetTempFilePath()
         Try
@@ -353,11 +336,9 @@ Partial Public Class MiniStatement
             body_str.Append("<br>This is Mail for Account Statement<br>")
 
             Dim filename_str As String = Path.GetFileName(tempFilePath)
-            Dim content_str As String = Convert.ToBase64String(File.ReadAllBytes(tempFilePath))
 
             Dim proxyFundTransfer As New Proxy.FundTransferClient()
-            Dim responseOfMail As String
-            responseOfMail = proxyFundTransfer.SendMail(body_str.ToString(), toEmailAddress, subject.ToString(), File.ReadAllBytes(tempFilePath), filename_str.ToString())
+            Dim responseOfMail As String = proxyFundTransfer.SendMail(body_str.ToString(), toEmailAddress, subject, File.ReadAllBytes(tempFilePath), filename_str)
             UserControls.MessageBox.Show(responseOfMail)
 
             If IsFileExist() Then
@@ -367,8 +348,6 @@ Partial Public Class MiniStatement
 
         Catch ex As Exception
             errorMsg = ex.Message
-        Finally
-
         End Try
     End Sub
 
@@ -391,18 +370,15 @@ Partial Public Class MiniStatement
             Dim post_data As String
 
             If FileName = "" Then
-                post_data = "to_email=" + to_mail.ToString() + "&subject=" + subject + "&html_content=" + msgbody.Replace("+", "%2B").ToString()
+                post_data = "to_email=" + to_mail.ToString() + "&subject=" + subject + "&html_content=" + msgbody.Replace("+", "%2B")
             Else
-                post_data = "to_email=" + to_mail.ToString() + "&subject=" + subject + "&html_content=" + msgbody.ToString() + "&attachment_1_filename=" + FileName.ToString() + "&attachment_1_base64_content=" + Convert.ToBase64String(FileContent).Replace("/", "%2F").Replace("+", "%2B").ToString()
+                post_data = "to_email=" + to_mail.ToString() + "&subject=" + subject + "&html_content=" + msgbody.ToString() + "&attachment_1_filename=" + FileName + "&attachment_1_base64_content=" + Convert.ToBase64String(FileContent).Replace("/", "%2F").Replace("+", "%2B")
 
             End If
 
-            Dim content_type_str = "application/x-www-form-urlencoded"
-            Dim httpContent_str = post_data
-            Dim contentType_str = content_type_str
-            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(httpContent_str)
+            Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(post_data)
 
-            If ConfigurationManager.AppSettings("meta_mail_url") Is Nothing = False Then
+            If ConfigurationManager.AppSettings("meta_mail_url") IsNot Nothing Then
                 post_url = ConfigurationManager.AppSettings.Get("meta_mail_url")
             Else
                 Throw New ApplicationException("Parameter missing in email setting")
@@ -410,7 +386,7 @@ Partial Public Class MiniStatement
 
             Dim request As WebRequest = WebRequest.Create(post_url)
             request.Method = "POST"
-            request.ContentType = contentType_str
+            request.ContentType = "application/x-www-form-urlencoded"
 
             request.Timeout = 15000
             request.ContentLength = byteArray.Length
@@ -469,7 +445,6 @@ Partial Public Class MiniStatement
 
     Protected Function IsClientEmailAvailable(ByVal accountId As Integer, ByVal orgElementID As Integer) As Boolean
 
-        Dim sbAccName As StringBuilder = New StringBuilder()
         Dim dsClientDetails As DataSet = New DataSet()
 
         Dim isAvailableEmailId As Boolean = False
@@ -508,7 +483,7 @@ Partial Public Class MiniStatement
     End Sub
 
     Protected Sub uxStatementGrid_DataBound(ByVal sender As Object, ByVal e As EventArgs) Handles uxStatementGrid.DataBound
-        CType(uxPrint, ui_Print).DataSource = uxStatementGrid.DataSource
+        uxPrint.DataSource = uxStatementGrid.DataSource
         uxPrint.DataBind()
     End Sub
 
