@@ -122,7 +122,7 @@ Partial Public Class MiniStatement
         IsClientEmailAvailable(Val(ViewState("AccountId")), Val(Bank.SessionHelper.SelectedAccountOrgElementId))
         If Not String.IsNullOrEmpty(uxClientEmailAddress.Value) Then
             If ViewState("Ledger") IsNot Nothing Then
-                AccountStatementReport(ViewState("dtAccDetails"), ViewState("Ledger"), 5, "LocalDisk")
+                AccountStatementReport(ViewState("dtAccDetails"), ViewState("Ledger"), CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, "LocalDisk")
             End If
         Else
             UserControls.MessageBox.Show("Your Email address is not Configured.")
