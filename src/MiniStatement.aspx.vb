@@ -244,14 +244,14 @@ Partial Public Class MiniStatement
 
             Dim openingbalance() As String
             Dim openingbalValue As String
-            Dim openingbalCurrency As String
+            Dim openingbalDrCr As String
             Dim openingBal As String
             If dataSourceLedgerReport.Tables(0).Rows(0)("Closing Balance").ToString() <> "" Then
                 Dim opbalance As String = dataSourceLedgerReport.Tables(0).Rows(0)("Closing Balance").ToString()
                 openingbalance = opbalance.Split(New [Char]() {" "c})
                 openingbalValue = openingbalance(0)
-                openingbalCurrency = openingbalance(1)
-                openingBal = FormatNumber(openingbalValue) & " " & openingbalCurrency
+                openingbalDrCr = openingbalance(1)
+                openingBal = FormatNumber(openingbalValue) & " " & openingbalDrCr
             Else
 
                 Dim zerobal As String = "0.00"
@@ -262,14 +262,14 @@ Partial Public Class MiniStatement
 
             Dim closebalance() As String
             Dim closebalValue As String
-            Dim closebalCurrency As String
+            Dim closebalDrCr As String
             Dim closingBal As String
             If dataSourceLedgerReport.Tables(0).Rows(dataSourceLedgerReport.Tables(0).Rows.Count - 1)("Closing Balance").ToString() <> "" Then
                 Dim clbalance As String = dataSourceLedgerReport.Tables(0).Rows(dataSourceLedgerReport.Tables(0).Rows.Count - 1)("Closing Balance").ToString()
                 closebalance = clbalance.Split(New [Char]() {" "c})
                 closebalValue = closebalance(0)
-                closebalCurrency = closebalance(1)
-                closingBal = FormatNumber(closebalValue) & " " & closebalCurrency
+                closebalDrCr = closebalance(1)
+                closingBal = FormatNumber(closebalValue) & " " & closebalDrCr
             Else
 
                 Dim zerobal As String = "0.00"
