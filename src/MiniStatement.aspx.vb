@@ -162,7 +162,6 @@ Partial Public Class MiniStatement
 
         Dim errorMessage As String = Nothing
         Dim dsClientAddress As New DataSet
-        Dim dsLedgerBalance As New DataSet
         Dim path As String
         Dim branchId As Integer
         Dim reportAttributes As ReportAttributes = Bank.SessionHelper.ReportAttributes
